@@ -8,6 +8,7 @@ Public Class Form1Tests
     Private ReadOnly Messages As New List(Of String)
     Private WithEvents Closer As New Timer With {.Interval = 100}
 
+    'Mono's message box keeps its text in msgbox_text.
     Private Sub Closer_Tick(sender As Object, e As EventArgs) Handles Closer.Tick
         For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) Not TypeOf f Is Form1).ToList()
             Messages.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
