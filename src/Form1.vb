@@ -17,6 +17,7 @@ Public Class Form1
                 MsgBox("No Devices Detected")
                 Me.Close()
             End If
+            ComboBox1.Items.Clear()
             Dim i As Short
             'Then retrieve a list of attached devices's Serial number and Description
             For i = 0 To DeviceCount - 1
@@ -59,6 +60,7 @@ Public Class Form1
         ' The value 3 purges both the receive and transmit buffers.
         FT_Status = FT_Purge(FT_Handle, 3)
         If FT_Status <> 0 Then
+            FT_Close(FT_Handle)
             MsgBox("Failed to open device.")
             Exit Sub
         End If
@@ -68,7 +70,9 @@ Public Class Form1
         FT_Status = FT_SetBitMode(FT_Handle, 0, 1)
 
         If FT_Status <> 0 Then
+            FT_Close(FT_Handle)
             MsgBox("Bit Mode Failed")
+            Exit Sub
         End If
 
         Button2.Enabled = False
@@ -82,6 +86,7 @@ Public Class Form1
         ' Returns the current pin levels as one byte, which is read on each 50 ms tick.
         FT_Status = FT_GetBitMode(FT_Handle, BytesWritten)
         If FT_Status <> 0 Then
+            Timer1.Enabled = False
             MsgBox("Read Failed") : Exit Sub
         Else
             Show_Input(BytesWritten)

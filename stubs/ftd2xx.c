@@ -11,6 +11,7 @@
 #define FT_OK 0
 #define FT_INVALID_HANDLE 1
 #define FT_DEVICE_NOT_FOUND 2
+#define FT_IO_ERROR 4
 #define FT_LIST_NUMBER_ONLY 0x80000000u
 #define FT_LIST_BY_INDEX 0x40000000u
 #define FT_OPEN_BY_SERIAL_NUMBER 1
@@ -106,10 +107,19 @@ int FT_SetBitMode(void *handle, unsigned char mask, unsigned char mode)
     return logged(c ? FT_OK : FT_INVALID_HANDLE, "FT_SetBitMode handle=%p mask=%u mode=%u", handle, mask, mode);
 }
 
+int FT_Close(void *handle)
+{
+    chip *c = opened(handle);
+    if (c) c->open = 0;
+    return logged(c ? FT_OK : FT_INVALID_HANDLE, "FT_Close handle=%p", handle);
+}
+
+/* A device that has left the file since it was opened is unplugged: its reads fail. */
 int FT_GetBitMode(void *handle, unsigned char *pins)
 {
     device devices[MAX_DEVICES];
-    if (!opened(handle)) return logged(FT_INVALID_HANDLE, "FT_GetBitMode handle=%p", handle);
-    load(devices, pins);
+    chip *c = opened(handle);
+    if (!c) return logged(FT_INVALID_HANDLE, "FT_GetBitMode handle=%p", handle);
+    if (c - chips >= load(devices, pins)) return logged(FT_IO_ERROR, "FT_GetBitMode handle=%p", handle);
     return logged(FT_OK, "FT_GetBitMode handle=%p pins=%u", handle, *pins);
 }

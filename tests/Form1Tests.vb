@@ -8,12 +8,13 @@ Public Class Form1Tests
     Private ReadOnly Messages As New List(Of String)
     Private WithEvents Closer As New Timer With {.Interval = 100}
 
-    'Mono's message box keeps its text in msgbox_text.
+    'Mono's message box keeps its text in msgbox_text. A form that shows box after box is closed too.
     Private Sub Closer_Tick(sender As Object, e As EventArgs) Handles Closer.Tick
         For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) Not TypeOf f Is Form1).ToList()
             Messages.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
             box.Close()
         Next
+        If Messages.Count > 10 Then Application.OpenForms.OfType(Of Form1)().ToList().ForEach(Sub(f) f.Close())
     End Sub
 
     Private Sub Pump(milliseconds As Integer)
@@ -81,7 +82,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub PinsShowLiveAsTheirRadioButtons()
+    Public Sub PinsShowLiveAsTheirRadioButtonsUntilAReadFails()
         Dim form = Listed("FT1 Chip One", "pins 0")
         form.Button2.PerformClick()
         For Each pins In {(3, True, True), (2, False, True), (0, False, False)}
@@ -89,6 +90,10 @@ Public Class Form1Tests
             Pump(200)
             Assert.Equal((pins.Item2, pins.Item3), (form.RadioButton1.Checked, form.RadioButton2.Checked))
         Next
+        File.WriteAllLines(DeviceFile, {"pins 3"})
+        Pump(500)
+        Assert.Equal({"Read Failed"}, Messages)
+        Assert.False(form.Timer1.Enabled)
     End Sub
 
     <Fact>
