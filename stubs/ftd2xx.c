@@ -19,7 +19,7 @@
 #define MAX_DEVICES 64
 
 typedef struct { char serial[16], description[64]; } device;
-typedef struct { int open; unsigned char mask, mode; } chip;
+typedef struct { int open; } chip;
 
 static chip chips[MAX_DEVICES];
 
@@ -102,9 +102,7 @@ int FT_Purge(void *handle, unsigned mask)
 
 int FT_SetBitMode(void *handle, unsigned char mask, unsigned char mode)
 {
-    chip *c = opened(handle);
-    if (c) { c->mask = mask; c->mode = mode; }
-    return logged(c ? FT_OK : FT_INVALID_HANDLE, "FT_SetBitMode handle=%p mask=%u mode=%u", handle, mask, mode);
+    return logged(opened(handle) ? FT_OK : FT_INVALID_HANDLE, "FT_SetBitMode handle=%p mask=%u mode=%u", handle, mask, mode);
 }
 
 int FT_Close(void *handle)
