@@ -2,7 +2,7 @@ Public Class Form1
     Dim DeviceCount%
     Dim DeviceIndex%
     Dim TempDevString$
-    Dim BytesWritten As Byte
+    Dim PinLevels As Byte
     Dim TempStringData$
     Dim BytesRead%
 
@@ -84,12 +84,12 @@ Public Class Form1
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
         ' Returns the current pin levels as one byte, which is read on each 50 ms tick.
-        FT_Status = FT_GetBitMode(FT_Handle, BytesWritten)
+        FT_Status = FT_GetBitMode(FT_Handle, PinLevels)
         If FT_Status <> 0 Then
             Timer1.Enabled = False
             MsgBox("Read Failed") : Exit Sub
         Else
-            Show_Input(BytesWritten)
+            Show_Input(PinLevels)
         End If
 
     End Sub
@@ -108,8 +108,8 @@ Public Class Form1
     Private Sub Show_Input(ByVal b As Byte)
         ' Bit 0 drives RadioButton1 and bit 1 drives RadioButton2. For example, the value 3 checks
         ' both, and 2 checks only RadioButton2.
-        Dim inputs As Byte = (BytesWritten And 1)
-        Dim inputs2 As Byte = (BytesWritten And 2)
+        Dim inputs As Byte = (PinLevels And 1)
+        Dim inputs2 As Byte = (PinLevels And 2)
         RadioButton1.Checked = inputs <> 0
         RadioButton2.Checked = inputs2 <> 0
 
