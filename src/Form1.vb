@@ -105,13 +105,11 @@ Public Class Form1
 
     End Sub
 
-    Private Sub Show_Input(ByVal b As Byte)
+    Private Sub Show_Input(ByVal pins As Byte)
         ' Bit 0 drives RadioButton1 and bit 1 drives RadioButton2. For example, the value 3 checks
         ' both, and 2 checks only RadioButton2.
-        Dim inputs As Byte = (PinLevels And 1)
-        Dim inputs2 As Byte = (PinLevels And 2)
-        RadioButton1.Checked = inputs <> 0
-        RadioButton2.Checked = inputs2 <> 0
+        RadioButton1.Checked = (pins And 1) <> 0
+        RadioButton2.Checked = (pins And 2) <> 0
 
     End Sub
 
