@@ -48,10 +48,10 @@ Public Class Form1
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         'The combobox will contain three data types
         'Count --------------- Serial Number ----------------- Description
-        Dim DS As Short
-        DS = ComboBox1.SelectedIndex
+        Dim SelectedDevice As Short
+        SelectedDevice = ComboBox1.SelectedIndex
         ' The combo position equals the driver index because items were added in index order.
-        FT_Status = FT_OpenByIndex(DS, FT_Handle)
+        FT_Status = FT_OpenByIndex(SelectedDevice, FT_Handle)
         If FT_Status <> 0 Then
             MsgBox("Failed to open device.")
             Exit Sub
