@@ -24,18 +24,18 @@ Public Class Form1
                 'First get serial number
                 DeviceIndex = i
                 TempDevString = Space(16)
-                FT_Status = FT_GetDeviceString(CInt(DeviceIndex), TempDevString, &H40000001)
+                FT_Status = FT_GetDeviceString(DeviceIndex, TempDevString, &H40000001)
                 If FT_Status <> 0 Then Exit Sub
                 ' This cut depends on the driver writing a null within the buffer.
                 FT_Serial_Number = Strings.Left(TempDevString, InStr(1, TempDevString, vbNullChar) - 1)
                 'Then Get Device Description
 
                 TempDevString = Space(64)
-                FT_Status = FT_GetDeviceString(CInt(DeviceIndex), TempDevString, &H40000002)
+                FT_Status = FT_GetDeviceString(DeviceIndex, TempDevString, &H40000002)
                 If FT_Status <> 0 Then Exit Sub
                 FT_Description = Strings.Left(TempDevString, InStr(1, TempDevString, vbNullChar) - 1)
                 'Add device to device combo box
-                ComboBox1.Items.Add(CStr(i + 1) & " --- " & FT_Serial_Number & " --- " & FT_Description)
+                ComboBox1.Items.Add(i + 1 & " --- " & FT_Serial_Number & " --- " & FT_Description)
                 ComboBox1.Text = CStr(Me.ComboBox1.Items(0))
                 Label1.BackColor = Color.GreenYellow
             Next i
