@@ -3,8 +3,6 @@ Public Class Form1
     Dim DeviceIndex%
     Dim TempDevString$
     Dim PinLevels As Byte
-    Dim TempStringData$
-    Dim BytesRead%
 
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
